@@ -78,7 +78,7 @@ Public Class Program
                 Using b As New SolidBrush(bannerColor)
                     ' Repaints a solid patch over the tiled bottom band behind the version text so
                     ' it stays readable; it must come after the tile fill and before DrawString.
-                    g.FillRectangle(b, (workingArea.Width - sizeVersion.Width) \ 2 - 10, workingArea.Height - sizeVersion.Height - 28 - 6, sizeVersion.Width + 6, sizeVersion.Height + 6)
+                    g.FillRectangle(b, (workingArea.Width - sizeVersion.Width) \ 2 - 10, workingArea.Height - sizeVersion.Height - 28 - 6, sizeVersion.Width + 20, sizeVersion.Height + 6)
                 End Using
             End If
             Using b As New SolidBrush(foreColor)

@@ -99,8 +99,10 @@ Public Class AppHostTests
                 UseSettings("UAT", "true")
                 Using uat As Bitmap = Program.CreateFullScreenSplashImage(logo, Color.White, Color.Black)
                     Assert.Contains(Enumerable.Range(0, area.Width), Function(x) uat.GetPixel(x, 40).ToArgb() <> green)
-                    Dim left As Integer = text.Min(Function(p) p.X), top As Integer = text.Min(Function(p) p.Y)
-                    Assert.All(Enumerable.Range(left - 3, 40), Sub(x) Assert.Equal(green, uat.GetPixel(x, top - 3).ToArgb()))
+                    ' A solid patch, as in the plain image, holds the copyright with a margin on each side.
+                    Dim left As Integer = text.Min(Function(p) p.X), right As Integer = text.Max(Function(p) p.X), top As Integer = text.Min(Function(p) p.Y)
+                    Assert.All((From x In Enumerable.Range(left - 8, right - left + 17), y In Enumerable.Range(top - 3, text.Max(Function(p) p.Y) - top + 4)
+                               Select New Point(x, y)), Sub(p) Assert.Equal(plain.GetPixel(p.X, p.Y), uat.GetPixel(p.X, p.Y)))
                 End Using
             End Using
         End Using
