@@ -53,9 +53,9 @@ Public Class Program
 
     Public Shared Function CreateFullScreenSplashImage(ByVal img As Bitmap, backColor As Color, foreColor As Color) As Bitmap
         Dim FONT_LIGHT As New Font(DevExpress.Utils.AppearanceObject.DefaultFont.OriginalFontName, 10)
-        Dim VERSION As String = My.Application.Info.Copyright
+        Dim COPYRIGHT As String = My.Application.Info.Copyright
         Dim workingArea As Rectangle = SystemInformation.WorkingArea
-        Dim sizeVersion As Size = TextRenderer.MeasureText(VERSION, FONT_LIGHT)
+        Dim sizeCopyright As Size = TextRenderer.MeasureText(COPYRIGHT, FONT_LIGHT)
         Dim bannerColor As Color = Color.FromArgb(127, 204, 39)
         ' Sized to the working area, not the full screen bounds, so all offsets below are relative
         ' to it.
@@ -76,16 +76,16 @@ Public Class Program
                     g.FillRectangle(b, 0, workingArea.Height - 80, workingArea.Width, 80)
                 End Using
                 Using b As New SolidBrush(bannerColor)
-                    ' Repaints a solid patch over the tiled bottom band behind the version text so
+                    ' Repaints a solid patch over the tiled bottom band behind the copyright text so
                     ' it stays readable; it must come after the tile fill and before DrawString.
-                    g.FillRectangle(b, (workingArea.Width - sizeVersion.Width) \ 2 - 10, workingArea.Height - sizeVersion.Height - 28 - 6, sizeVersion.Width + 20, sizeVersion.Height + 6)
+                    g.FillRectangle(b, (workingArea.Width - sizeCopyright.Width) \ 2 - 10, workingArea.Height - sizeCopyright.Height - 28 - 6, sizeCopyright.Width + 20, sizeCopyright.Height + 6)
                 End Using
             End If
             Using b As New SolidBrush(foreColor)
                 ' The text sits 28 px above the bottom edge, inside the 80 px band, e.g. height
                 ' 1040, text 17: y = 995.
-                Dim ptVersion As New Point((workingArea.Width - sizeVersion.Width) \ 2, workingArea.Height - sizeVersion.Height - 28)
-                g.DrawString(VERSION, FONT_LIGHT, b, ptVersion)
+                Dim ptCopyright As New Point((workingArea.Width - sizeCopyright.Width) \ 2, workingArea.Height - sizeCopyright.Height - 28)
+                g.DrawString(COPYRIGHT, FONT_LIGHT, b, ptCopyright)
             End Using
         End Using
         Return result
